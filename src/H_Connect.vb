@@ -1,0 +1,67 @@
+Module H_Connect
+
+    ''' <summary>
+    ''' Makes up to four handshake attempts, stopping at the first success, and each failure
+    ''' stores a message in ScState.Runss. The result comes from DataLayout.Runcode, not from
+    ''' the loop outcome.
+    ''' </summary>
+    Public Function Connect1() As Boolean
+        Dim ID As Long = 15, mi As Integer
+        For mi = 0 To 3 '握手命令反复连
+            If SC__Send.SCsend1(ScState.CommandHeader, 8, ID, 300, 1, "06") = False Then ScState.Runss = "握手命令失败 <" & ScState.ReadHex Else Exit For
+        Next
+        Return DataLayout.Runcode
+    End Function
+
+    ''' <summary>
+    ''' Sends the first 8 bytes of WriteBuf row 1 up to twice and returns True only when the
+    ''' first reply byte is &amp;H6.
+    ''' </summary>
+    Public Function Connect() As Boolean
+        Dim COUNTEX As Long
+        Dim Mi As Integer, ti As Integer, num As Long
+        Dim WordSend(7) As Byte
+        Connect = True
+        For ti = 0 To 1 '最多只握手2次
+            For Mi = 0 To 7
+                WordSend(Mi) = WriteBuf(1, Mi)
+            Next Mi
+            ' Clearing both buffers keeps a stale byte from being taken as the reply.
+            Form1.SerialPort1.DiscardOutBuffer() '清空串口缓冲
+            Form1.SerialPort1.DiscardInBuffer() '清空接收缓冲
+            Form1.SerialPort1.Write(WordSend, 0, 8)
+
+            num = 0
+            Do
+                num = num + 1
+                COUNTEX = Form1.SerialPort1.BytesToRead
+                Sleep(10)
+            Loop Until num > TIMEREAD Or COUNTEX = 1 '读缓冲的数量
+            If num > TIMEREAD Then
+                If ti > 0 Then
+                    Connect = False
+                    Exit Function
+                End If
+            Else
+                Erase RRW
+                ' Reads every waiting byte, which may be more than one, but only the first is
+                ' checked.
+                ReDim RRW(0 To Form1.SerialPort1.BytesToRead - 1)
+                Form1.SerialPort1.Read(RRW, 0, Form1.SerialPort1.BytesToRead)
+                Mi = UBound(RRW)
+                If RRW(0) = &H6 Then
+                    Connect = True 'OK
+                    Exit For
+                Else
+                    If ti > 0 Then
+                        Return False
+                    End If
+                End If
+            End If
+
+        Next
+
+    End Function
+
+
+End Module
