@@ -28,8 +28,8 @@ Module G_ReadToLoad
             FlagChannel = PartChannel + 1
             ' Bytes are joined from 7 down to 4, so byte 7 forms the leading digits. The
             ' transmit frequency uses bytes 11 down to 8 the same way.
-            FQstr = NUMtoHEX(ReadData(PartChannel, 7)) & NUMtoHEX(ReadData(PartChannel, 6)) & NUMtoHEX(ReadData(PartChannel, 5)) & NUMtoHEX(ReadData(PartChannel, 4))
-            FQstr1 = NUMtoHEX(ReadData(PartChannel, 11)) & NUMtoHEX(ReadData(PartChannel, 10)) & NUMtoHEX(ReadData(PartChannel, 9)) & NUMtoHEX(ReadData(PartChannel, 8))
+            FQstr = ToHexByte(ReadData(PartChannel, 7)) & ToHexByte(ReadData(PartChannel, 6)) & ToHexByte(ReadData(PartChannel, 5)) & ToHexByte(ReadData(PartChannel, 4))
+            FQstr1 = ToHexByte(ReadData(PartChannel, 11)) & ToHexByte(ReadData(PartChannel, 10)) & ToHexByte(ReadData(PartChannel, 9)) & ToHexByte(ReadData(PartChannel, 8))
 
             ' Bit 1 of flag byte 8 picks the frequency encoding. When set, the hex digits are
             ' read as decimal digits; when clear, they are a binary value parsed as hex.
@@ -98,8 +98,8 @@ Module G_ReadToLoad
                 If (ReadData(2 * (Mi + 1) + 1 + 5, 8) And 2) \ 2 Then
                     ' Receive code comes from bytes 5 and 4 and transmit code from bytes 7 and
                     ' 6, with the higher byte first in each pair.
-                    PPstr = NUMtoHEX(ReadData(2 * (Mi + 1) + 1 + 5, 5)) & NUMtoHEX(ReadData(2 * (Mi + 1) + 1 + 5, 4))
-                    PCBstr = NUMtoHEX(ReadData(2 * (Mi + 1) + 1 + 5, 7)) & NUMtoHEX(ReadData(2 * (Mi + 1) + 1 + 5, 6))
+                    PPstr = ToHexByte(ReadData(2 * (Mi + 1) + 1 + 5, 5)) & ToHexByte(ReadData(2 * (Mi + 1) + 1 + 5, 4))
+                    PCBstr = ToHexByte(ReadData(2 * (Mi + 1) + 1 + 5, 7)) & ToHexByte(ReadData(2 * (Mi + 1) + 1 + 5, 6))
 
                     If PPstr = "FFFF" Then
                         Form1.DGV(2, Mi).Value = "OFF"

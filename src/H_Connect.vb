@@ -63,5 +63,53 @@ Module H_Connect
 
     End Function
 
+    ''' <summary>
+    ''' Sends StartByte and takes the radio's 8-byte answer: 2 model bytes, then its password as ASCII
+    ''' in bytes 2 to 7, FF where it has none. PassWordFlag is True when that password equals the
+    ''' text of Form1.TextBox1. Then sends AckByte and returns True when the radio answers 06.
+    ''' </summary>
+    Public Function SendStart1() As Boolean
+        Dim Mi As Integer, RadioPass As String = ""
+        passwork = Form1.TextBox1.Text
+        If SC__Send.SCsend1(ScState.StartByte, 1, 15, 300, 8, "") = False Then Return False
+        For Mi = 2 To 7
+            If ScState.ReadBuffer(Mi) <> &HFF Then RadioPass = RadioPass & Chr(ScState.ReadBuffer(Mi))
+        Next
+        PassWordFlag = (RadioPass = passwork)
+        Return SC__Send.SCsend1(ScState.AckByte, 1, 15, 300, 1, "06")
+    End Function
+
+    ''' <summary>
+    ''' Sends the read command of each row A to B from WriteBuf and keeps the 12-byte answer,
+    ''' 57 HH LL 08 and 8 data bytes, in CopyReadData. A row without a full answer ends it with False.
+    ''' </summary>
+    Public Function ReadFQData(ByVal A As Integer, ByVal B As Integer) As Boolean
+        Dim WordSend(3) As Byte, Row, Mi As Integer
+        For Row = A To B
+            For Mi = 0 To 3
+                WordSend(Mi) = WriteBuf(Row, Mi)
+            Next Mi
+            If SC__Send.SCsend1(WordSend, 4, 15, 300, 12, "57") = False Then Return False
+            For Mi = 0 To 11
+                CopyReadData(Row, Mi) = ScState.ReadBuffer(Mi)
+            Next Mi
+        Next Row
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Sends the 12 bytes of each ReadData row A to B as they stand; a row that the radio does not
+    ''' answer with 06 ends it with False.
+    ''' </summary>
+    Public Function WriteData(ByVal A As Integer, ByVal B As Integer) As Boolean
+        Dim WordSend(11) As Byte, Row, Mi As Integer
+        For Row = A To B
+            For Mi = 0 To 11
+                WordSend(Mi) = ReadData(Row, Mi)
+            Next Mi
+            If SC__Send.SCsend1(WordSend, 12, 15, 300, 1, "06") = False Then Return False
+        Next Row
+        Return True
+    End Function
 
 End Module

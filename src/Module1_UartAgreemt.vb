@@ -130,6 +130,9 @@ Module Module1_UartAgreememt
         If n < &H10 Then r = "0" & r
         ToHexByte = r
     End Function
+    Public Sub Sleep(ByVal ms As Long)
+        System.Threading.Thread.Sleep(CInt(ms))
+    End Sub
     ''' <summary>
     ''' The range p1 to p2 is inclusive. If p2 &lt; p1, the result is "".
     ''' </summary>
