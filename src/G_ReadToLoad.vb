@@ -49,6 +49,7 @@ Module G_ReadToLoad
                             Form1.CB1index = CB1CH
                             Form1.ComboBox1.SelectedIndex = CB1CH
                             If RXFQMin <= FQ And FQ <= RXFQMax Then
+                                Exit For
                             End If
                         Next
                     End If
