@@ -146,6 +146,9 @@ Partial Class Form1
         Me.SaveButton.Text = "Save"
         Me.SaveButton.SetBounds(262, 545, 115, 28)
         Me.Controls.Add(Me.SaveButton)
+        Me.SaveFileDialog1 = New System.Windows.Forms.SaveFileDialog()
+        Me.SaveFileDialog1.Filter = "*.dat|*.dat"
+        Me.SaveFileDialog1.DefaultExt = "dat"
         Me.ClientSize = New System.Drawing.Size(1024, 585)
         Me.Text = "Analog1"
     End Sub
@@ -189,4 +192,5 @@ Partial Class Form1
     Friend WithEvents ReadButton As System.Windows.Forms.Button
     Friend WithEvents WriteButton As System.Windows.Forms.Button
     Friend WithEvents SaveButton As System.Windows.Forms.Button
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
 End Class

@@ -32,4 +32,8 @@ Public Class Form1
         Form2.RorW = False
         Form2.ShowDialog()
     End Sub
+
+    Private Sub SaveButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveButton.Click
+        If SaveFileDialog1.ShowDialog() = DialogResult.OK Then File_Save(SaveFileDialog1.FileName)
+    End Sub
 End Class
