@@ -1,11 +1,12 @@
 Public Class ReadToLoadTests
-    ''' <summary>Makes ReadData an empty radio's, then puts Bytes from byte 4 of Row on.</summary>
+    ''' <summary>Puts Bytes into ReadData row Row from byte 4 on.</summary>
     Private Sub Put(ByVal Row As Integer, ByVal ParamArray Bytes As Byte())
         For I = 0 To Bytes.Length - 1
             ReadData(Row, 4 + I) = Bytes(I)
         Next
     End Sub
 
+    ''' <summary>Makes ReadData an empty radio's: every data byte FF.</summary>
     Private Sub Blank()
         For Row = 0 To DataLayout.RDstopline
             Put(Row, Enumerable.Repeat(CByte(&HFF), 8).ToArray())
