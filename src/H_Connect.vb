@@ -47,7 +47,7 @@ Module H_Connect
                 ' Reads every waiting byte, which may be more than one, but only the first is
                 ' checked.
                 ReDim RRW(0 To Form1.SerialPort1.BytesToRead - 1)
-                Form1.SerialPort1.Read(RRW, 0, Form1.SerialPort1.BytesToRead)
+                Form1.SerialPort1.Read(RRW, 0, RRW.Length)
                 Mi = UBound(RRW)
                 If RRW(0) = &H6 Then
                     Connect = True 'OK

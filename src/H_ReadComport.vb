@@ -67,6 +67,8 @@ Module H_ReadComport
                     Form1.SerialPort1.Close()
                 Catch ex As Exception
                     MsgboxCH(LangStr(1421), 6)
+                    Form2.Button1.Enabled = True
+                    Form1.SerialPort1.Close()
                     Exit Sub
                 End Try
             End If
@@ -77,6 +79,7 @@ STOPOPEN:
                 MsgboxCH(LangStr(1417), 6)
                 Form2.Button1.Enabled = True
                 Form2.Button1.Focus()
+                Form1.SerialPort1.Close()
                 Exit Sub
             End If
 
@@ -101,12 +104,15 @@ STOPOPEN:
                 Form1.SerialPort1.Open()
 
                 If Connect1() Then
-                    ' In this routine Conchk reflects Connect1 alone.
+                    ' Conchk turns True when a port answers Connect1, and False if its handshake fails.
                     Conchk = True
                     Form1.COMStatus.Text = chkButton.Text
                     chkButton.Checked = True
                     '                握手
-                    SendStart1()
+                    If SendStart1() = False Then
+                        Conchk = False
+                        Exit For
+                    End If
                     Select Case PassWordFlag
                         Case False
                             MsgboxCH(LangStr(1422), 6)
@@ -154,11 +160,12 @@ STOPOPEN:
             End If
         Next chkButton
 
-        ' No enabled port answered Connect1.
+        ' No enabled port answered Connect1, or the handshake failed.
         If Conchk = False Then  'Conchk为“握手是否成功”
             MsgboxCH(LangStr(1417), 6)
             Form2.Button1.Enabled = True
             Form2.Button1.Focus()
+            Form1.SerialPort1.Close()
             Exit Sub
         End If
 
