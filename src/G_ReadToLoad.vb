@@ -8,7 +8,7 @@ Module G_ReadToLoad
     Public Sub ReadToLoad()
         Dim Mi As Integer
         Dim FQstr, PPstr, PCBstr, FQstr1 As String
-        Dim CotlChannel, PartChannel, FlagChannel As Integer
+        Dim PartChannel, FlagChannel As Integer
         ' ComboBox14 is rebuilt on each load. Index 0 is always "OFF", followed by the 1-based
         ' number of each channel that has a receive frequency, in channel order.
         Form1.ComboBox14.Items.Clear()
@@ -19,11 +19,9 @@ Module G_ReadToLoad
         ReadBeginL = True
 
 
-        CotlChannel = Form1.DGV.Columns.Count
         For Mi = 0 To (Form1.DGV.Rows.Count - 1)
             ' Each grid row uses two buffer rows: frequencies at 2*(Mi+1)+5 and codes and
-            ' flags at the next row, so grid row 0 uses rows 7 and 8. The 2*(Mi+1)+1+4 and
-            ' 2*(Mi+1)+1+5 forms below are these same two rows.
+            ' flags at the next row, so grid row 0 uses rows 7 and 8.
             PartChannel = 2 * (Mi + 1) + 5
             FlagChannel = PartChannel + 1
             ' Bytes are joined from 7 down to 4, so byte 7 forms the leading digits. The
@@ -79,10 +77,10 @@ Module G_ReadToLoad
                         ' Continue For skips the transmit copy and all code and flag columns
                         ' for this channel. The ComboBox14 entry added above stays.
                         Form1.DGV(1, Mi).Value = ""
-                        ReadData(2 * (Mi + 1) + 1 + 4, 7) = &HFF
-                        ReadData(2 * (Mi + 1) + 1 + 4, 8) = &HFF
-                        ReadData(2 * (Mi + 1) + 1 + 4, 9) = &HFF
-                        ReadData(2 * (Mi + 1) + 1 + 4, 10) = &HFF
+                        ReadData(PartChannel, 7) = &HFF
+                        ReadData(PartChannel, 8) = &HFF
+                        ReadData(PartChannel, 9) = &HFF
+                        ReadData(PartChannel, 10) = &HFF
                         Continue For
                     End Try
                 End If
@@ -96,11 +94,11 @@ Module G_ReadToLoad
                 ' This is the same bit 1 as the frequency test. When clear, the code bytes are
                 ' not decoded and both code columns show the encrypted text in the current
                 ' language.
-                If (ReadData(2 * (Mi + 1) + 1 + 5, 8) And 2) \ 2 Then
+                If (ReadData(FlagChannel, 8) And 2) \ 2 Then
                     ' Receive code comes from bytes 5 and 4 and transmit code from bytes 7 and
                     ' 6, with the higher byte first in each pair.
-                    PPstr = ToHexByte(ReadData(2 * (Mi + 1) + 1 + 5, 5)) & ToHexByte(ReadData(2 * (Mi + 1) + 1 + 5, 4))
-                    PCBstr = ToHexByte(ReadData(2 * (Mi + 1) + 1 + 5, 7)) & ToHexByte(ReadData(2 * (Mi + 1) + 1 + 5, 6))
+                    PPstr = ToHexByte(ReadData(FlagChannel, 5)) & ToHexByte(ReadData(FlagChannel, 4))
+                    PCBstr = ToHexByte(ReadData(FlagChannel, 7)) & ToHexByte(ReadData(FlagChannel, 6))
 
                     If PPstr = "FFFF" Then
                         Form1.DGV(2, Mi).Value = "OFF"
@@ -147,18 +145,18 @@ Module G_ReadToLoad
                 ' Each flag bit of byte 8 picks item 0 or 1 of its column's list, so each of
                 ' these columns needs at least two items. Bit 1 feeds column 12 as well as the
                 ' encoding tests above.
-                Form1.DGV(5, Mi).Value = Form1.Column6.Items((ReadData(2 * (Mi + 1) + 1 + 5, 8) And &H10) \ &H10)
-                Form1.DGV(6, Mi).Value = Form1.Column7.Items((ReadData(2 * (Mi + 1) + 1 + 5, 8) And &H8) \ &H8)
-                Form1.DGV(7, Mi).Value = Form1.Column8.Items((ReadData(2 * (Mi + 1) + 1 + 5, 8) And &H4) \ &H4)
-                Form1.DGV(8, Mi).Value = Form1.Column9.Items((ReadData(2 * (Mi + 1) + 1 + 5, 8) And &H1) \ &H1)
+                Form1.DGV(5, Mi).Value = Form1.Column6.Items((ReadData(FlagChannel, 8) And &H10) \ &H10)
+                Form1.DGV(6, Mi).Value = Form1.Column7.Items((ReadData(FlagChannel, 8) And &H8) \ &H8)
+                Form1.DGV(7, Mi).Value = Form1.Column8.Items((ReadData(FlagChannel, 8) And &H4) \ &H4)
+                Form1.DGV(8, Mi).Value = Form1.Column9.Items((ReadData(FlagChannel, 8) And &H1) \ &H1)
 
                 '        发射状态
-                Form1.DGV(9, Mi).Value = Form1.Column10.Items((ReadData(2 * (Mi + 1) + 1 + 5, 8) And &H20) \ &H20)
+                Form1.DGV(9, Mi).Value = Form1.Column10.Items((ReadData(FlagChannel, 8) And &H20) \ &H20)
                 '        功率类型
-                Form1.DGV(10, Mi).Value = Form1.Column11.Items((ReadData(2 * (Mi + 1) + 1 + 5, 8) And &H40) \ &H40)
+                Form1.DGV(10, Mi).Value = Form1.Column11.Items((ReadData(FlagChannel, 8) And &H40) \ &H40)
                 '        加扰寄存器 disable
-                Form1.DGV(11, Mi).Value = Form1.Column12.Items((ReadData(2 * (Mi + 1) + 1 + 5, 8) And &H80) \ &H80)
-                Form1.DGV(12, Mi).Value = Form1.Column13.Items((ReadData(2 * (Mi + 1) + 1 + 5, 8) And &H2) \ &H2)
+                Form1.DGV(11, Mi).Value = Form1.Column12.Items((ReadData(FlagChannel, 8) And &H80) \ &H80)
+                Form1.DGV(12, Mi).Value = Form1.Column13.Items((ReadData(FlagChannel, 8) And &H2) \ &H2)
             End If
         Next
 
