@@ -1,11 +1,10 @@
 Module H_ReadComport
 
     ''' <summary>
-    ''' RorW False writes buffer rows 5 to RDstopline to the radio, and True reads them. Case
-    ''' COMchk matches True because COMchk is always True.
+    ''' RorW False writes buffer rows 5 to RDstopline to the radio, and True reads them.
     ''' </summary>
     Public Sub Read_Comport(ByVal RorW As Boolean)
-        Dim COMchk As Boolean = True, Conchk As Boolean = False
+        Dim Conchk As Boolean = False
         Get_PortName()
         ' If the port cannot be opened, Form3 is shown and nothing is transferred.
         If Uart.COMopen(True) = False Then
@@ -30,7 +29,7 @@ Module H_ReadComport
                         Form2.Button1.Enabled = True
                         Form2.Button1.Focus()
                         Exit Sub
-                    Case COMchk
+                    Case True
                 End Select
                 Try
                     Select Case RorW
@@ -45,7 +44,7 @@ Module H_ReadComport
                                 MsgboxCH(LangStr(1421), 6)
                             End If
                             Form2.Close()
-                        Case COMchk
+                        Case True
                             '频率、功率
                             If ReadFQData(5, DataLayout.RDstopline) Then
                                 For PartChannel = 5 To DataLayout.RDstopline
@@ -92,7 +91,7 @@ STOPOPEN:
     ''' fails.
     ''' </summary>
     Public Sub Read_Comport0(ByVal RorW As Boolean)  '主要是读频率与功率数据，同时加载缓存数组ReadData
-        Dim COMchk As Boolean = True, Conchk As Boolean = False
+        Dim Conchk As Boolean = False
         Get_PortName()
         For Each chkButton As System.Windows.Forms.RadioButton In Form3.GroupBox1.Controls
             ' SerialPort does not allow PortName to change while the port is open, so any
@@ -121,7 +120,7 @@ STOPOPEN:
                             Form2.Button1.Enabled = True
                             Form2.Button1.Focus()
                             Exit Sub
-                        Case COMchk
+                        Case True
                     End Select
                     Select Case RorW
                         Case False
@@ -135,7 +134,7 @@ STOPOPEN:
                                 MsgboxCH(LangStr(1421), 6)
                             End If
                             Form2.Close()
-                        Case COMchk
+                        Case True
                             '频率、功率
                             If ReadFQData(5, DataLayout.RDstopline) Then
                                 For PartChannel = 5 To DataLayout.RDstopline
