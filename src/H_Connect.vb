@@ -6,9 +6,9 @@ Module H_Connect
     ''' the loop outcome.
     ''' </summary>
     Public Function Connect1() As Boolean
-        Dim ID As Long = 15, mi As Integer
+        Dim DT As Long = 15, mi As Integer
         For mi = 0 To 3 '握手命令反复连
-            If SC__Send.SCsend1(ScState.CommandHeader, 8, ID, 300, 1, "06") = False Then ScState.Runss = "握手命令失败 <" & ScState.ReadHex Else Exit For
+            If SC__Send.SCsend1(ScState.CommandHeader, ScState.CommandHeaderLength, DT, 300, 1, "06") = False Then ScState.Runss = "握手命令失败 <" & ScState.ReadHex Else Exit For
         Next
         Return DataLayout.Runcode
     End Function
@@ -48,7 +48,6 @@ Module H_Connect
                 ' checked.
                 ReDim RRW(0 To Form1.SerialPort1.BytesToRead - 1)
                 Form1.SerialPort1.Read(RRW, 0, RRW.Length)
-                Mi = UBound(RRW)
                 If RRW(0) = &H6 Then
                     Connect = True 'OK
                     Exit For
