@@ -69,12 +69,12 @@ Module H_Connect
     ''' </summary>
     Public Function SendStart1() As Boolean
         Dim Mi As Integer, RadioPass As String = ""
-        passwork = Form1.TextBox1.Text
+        PassWord = Form1.TextBox1.Text
         If SC__Send.SCsend1(ScState.StartByte, 1, 15, 300, 8, "") = False Then Return False
         For Mi = 2 To 7
             If ScState.ReadBuffer(Mi) <> &HFF Then RadioPass = RadioPass & Chr(ScState.ReadBuffer(Mi))
         Next
-        PassWordFlag = (RadioPass = passwork)
+        PassWordFlag = (RadioPass = PassWord)
         Return SC__Send.SCsend1(ScState.AckByte, 1, 15, 300, 1, "06")
     End Function
 

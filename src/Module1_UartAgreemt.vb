@@ -6,7 +6,7 @@ Imports System.Runtime.InteropServices
 Module Module1_UartAgreememt
     Public TIMEREAD As Long
     Public MSCOMMFlag As Boolean
-    Public passwork As String '输入密码框内的密码
+    Public PassWord As String '输入密码框内的密码
     Public ActivePortButton As RadioButton
     Public Sub UART_Init()
         ' Fixed framing of 9600 baud, 8N1. No timeouts are set here, so reads rely on the polling
@@ -52,7 +52,7 @@ Module Module1_UartAgreememt
     End Sub
 
     Public Sub CommandLoad()
-        Dim Passs(6), p0, p1, p2, p3, p4, p5, p6, p11, S9 As String
+        Dim Passs(6), p0, p1, p2, p3, p4, p5, p6, p7, S9 As String
         Dim I, S8 As Integer
         Dim m As String
         TIMEREAD = 50  '串口通讯的超时时间
@@ -67,11 +67,11 @@ Module Module1_UartAgreememt
         p4 = Hex(Asc(Passs(3)))
         p5 = Hex(Asc(Passs(4)))
         p6 = Hex(Asc(Passs(5)))
-        p11 = Hex(Asc(Passs(6)))
+        p7 = Hex(Asc(Passs(6)))
 
         ' Each character becomes two hex digits, so S9 is "02" plus seven bytes, eight tokens in
         ' all.
-        S9 = Trim("02" & Space(1) & p1 & Space(1) & p2 & Space(1) & p3 & Space(1) & p4 & Space(1) & p5 & Space(1) & p6 & Space(1) & p11)
+        S9 = Trim("02" & Space(1) & p1 & Space(1) & p2 & Space(1) & p3 & Space(1) & p4 & Space(1) & p5 & Space(1) & p6 & Space(1) & p7)
         StrData(1, S9)
         StrData(2, "02")
         StrData(3, "06")

@@ -77,7 +77,7 @@ Module Y_File_Save
 
     Public Sub File_Save(ByVal FileName As String)
         Dim I As Integer
-        Call SaveDatachang(5, DataLayout.RDstopline)
+        Call SaveDataChange(5, DataLayout.RDstopline)
         ' This replaces any existing file. Each row holds 12 hex bytes with a trailing space, 36
         ' characters in all.
         Dim sw As New System.IO.StreamWriter(FileName)
@@ -90,7 +90,7 @@ Module Y_File_Save
         sw.Close()
     End Sub
 
-    Public Sub SaveDatachang(ByVal A As Integer, ByVal B As Integer)
+    Public Sub SaveDataChange(ByVal A As Integer, ByVal B As Integer)
         Dim A1 As String
         Dim I, J As Integer
         For I = A To B
