@@ -8,7 +8,7 @@ Module H_Connect
     Public Function Connect1() As Boolean
         Dim DT As Long = 15, mi As Integer
         For mi = 0 To 3 '握手命令反复连
-            If SC__Send.SCsend1(ScState.CommandHeader, ScState.CommandHeaderLength, DT, 300, 1, "06") = False Then ScState.Runss = "握手命令失败 <" & ScState.ReadHex Else Exit For
+            If SC_Send.SCsend1(ScState.CommandHeader, ScState.CommandHeaderLength, DT, 300, 1, "06") = False Then ScState.Runss = "握手命令失败 <" & ScState.ReadHex Else Exit For
         Next
         Return DataLayout.Runcode
     End Function
@@ -70,12 +70,12 @@ Module H_Connect
     Public Function SendStart1() As Boolean
         Dim Mi As Integer, RadioPass As String = ""
         PassWord = Form1.TextBox1.Text
-        If SC__Send.SCsend1(ScState.StartByte, 1, 15, 300, 8, "") = False Then Return False
+        If SC_Send.SCsend1(ScState.StartByte, 1, 15, 300, 8, "") = False Then Return False
         For Mi = 2 To 7
             If ScState.ReadBuffer(Mi) <> &HFF Then RadioPass = RadioPass & Chr(ScState.ReadBuffer(Mi))
         Next
         PassWordFlag = (RadioPass = PassWord)
-        Return SC__Send.SCsend1(ScState.AckByte, 1, 15, 300, 1, "06")
+        Return SC_Send.SCsend1(ScState.AckByte, 1, 15, 300, 1, "06")
     End Function
 
     ''' <summary>
@@ -88,7 +88,7 @@ Module H_Connect
             For Mi = 0 To 3
                 WordSend(Mi) = WriteBuf(Row, Mi)
             Next Mi
-            If SC__Send.SCsend1(WordSend, 4, 15, 300, 12, "57") = False Then Return False
+            If SC_Send.SCsend1(WordSend, 4, 15, 300, 12, "57") = False Then Return False
             For Mi = 0 To 11
                 CopyReadData(Row, Mi) = ScState.ReadBuffer(Mi)
             Next Mi
@@ -106,7 +106,7 @@ Module H_Connect
             For Mi = 0 To 11
                 WordSend(Mi) = ReadData(Row, Mi)
             Next Mi
-            If SC__Send.SCsend1(WordSend, 12, 15, 300, 1, "06") = False Then Return False
+            If SC_Send.SCsend1(WordSend, 12, 15, 300, 1, "06") = False Then Return False
         Next Row
         Return True
     End Function

@@ -3,7 +3,7 @@ Imports System.IO.Ports
 Imports System.Runtime.InteropServices
 
 
-Module Module1_UartAgreememt
+Module UartProtocol
     Public TIMEREAD As Long
     Public MSCOMMFlag As Boolean
     Public PassWord As String '输入密码框内的密码

@@ -17,7 +17,7 @@ Module ScState
     Public TickStart As Long
 End Module
 
-Module SC__Send
+Module SC_Send
     Public Function SCsend1(ByVal b() As Byte, ByVal N As Integer, ByVal DT As Long, ByVal TTN As Integer, ByVal RN As Integer, ByVal Checkss As String) As Boolean
         Dim port As System.IO.Ports.SerialPort
         '端口发送队列  延时时间   时间超过TTN   接受字符数小于  RN   返回正确            
