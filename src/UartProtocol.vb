@@ -1,6 +1,5 @@
 Imports System
 Imports System.IO.Ports
-Imports System.Runtime.InteropServices
 
 
 Module UartProtocol
@@ -131,7 +130,7 @@ Module UartProtocol
         ToHexByte = r
     End Function
     Public Sub Sleep(ByVal ms As Long)
-        System.Threading.Thread.Sleep(CInt(ms))
+        System.Threading.Thread.Sleep(ms)
     End Sub
     ''' <summary>
     ''' The range p1 to p2 is inclusive. If p2 &lt; p1, the result is "".
